@@ -53,6 +53,12 @@ Public Class Form1Tests
         Return form.Controls.Find(name, True)(0)
     End Function
 
+    Private Shared Function NewDrawing(name As String, header As String) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), name)
+        IO.File.WriteAllText(path, "  0" & vbLf & "SECTION" & vbLf & "  2" & vbLf & "HEADER" & vbLf & header & "  0" & vbLf & "ENDSEC" & vbLf & "  0" & vbLf & "EOF" & vbLf)
+        Return path
+    End Function
+
     <Fact>
     Public Sub StartShowsTypesAndVersions()
         Using form As New DxfConverter.Form1()
@@ -68,8 +74,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ApriPutsChosenFileInSourceBox()
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "apri.dxf")
-        IO.File.WriteAllText(path, "")
+        Dim path As String = NewDrawing("apri.dxf", "")
         Using form As New DxfConverter.Form1()
             form.Show()
             Click(form, "btOpen", path)
@@ -77,6 +82,43 @@ Public Class Form1Tests
             Assert.Equal(path, Control(form, "txtInput").Text)
             Click(form, "btOpen", CStr(Nothing))
             Assert.Equal(path, Control(form, "txtInput").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SalvaConvertsToChosenTypeAndVersion()
+        Dim source As String = NewDrawing("salva sorgente.dxf", "  9" & vbLf & "$ACADVER" & vbLf & "  1" & vbLf & "AC1009" & vbLf)
+        Dim output As String = IO.Path.Combine(IO.Path.GetTempPath(), "salva uscita.dxf")
+        IO.File.Delete(output)
+        Using form As New DxfConverter.Form1()
+            form.Show()
+            Click(form, "btOpen", source)
+            CType(Control(form, "cboType"), ComboBox).SelectedValue = "DXF"
+            CType(Control(form, "cboVersion"), ComboBox).SelectedValue = "ACAD2013"
+            ' Under Mono, opening the written file in the desktop's viewer fails with this exception.
+            Try
+                Click(form, "btSave", output)
+            Catch ex As ComponentModel.Win32Exception
+            End Try
+            Assert.Equal({"File DXF"}, shown)
+            Assert.Contains("$ACADVER" & vbLf & "  1" & vbLf & "AC1027" & vbLf, IO.File.ReadAllText(output))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SalvaReportsErrors()
+        Using form As New DxfConverter.Form1()
+            form.Show()
+            Click(form, "btSave")
+            Assert.StartsWith("Impossibile convertire", Assert.Single(shown))
+
+            Dim source As String = NewDrawing("senza versione.dxf", "")
+            Dim output As String = IO.Path.Combine(IO.Path.GetTempPath(), "senza versione.dwg")
+            IO.File.Delete(output)
+            Click(form, "btOpen", source)
+            Click(form, "btSave", output)
+            Assert.Equal({"File DWG", "Errore imprevisto durante la conversione!", "$ACADVER non trovato in " & source & Environment.NewLine}, shown)
+            Assert.False(IO.File.Exists(output))
         End Using
     End Sub
 End Class
