@@ -34,7 +34,7 @@ Public Class Form1Tests
             End Sub
         timer.Start()
         Try
-            CType(form.Controls.Find(button, True)(0), Button).PerformClick()
+            CType(Control(form, button), Button).PerformClick()
         Finally
             timer.Dispose()
         End Try
