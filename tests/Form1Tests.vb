@@ -119,6 +119,20 @@ Public Class Form1Tests
             Click(form, "btSave", output)
             Assert.Equal({"File DWG", "Errore imprevisto durante la conversione!", "$ACADVER non trovato in " & source & Environment.NewLine}, shown)
             Assert.False(IO.File.Exists(output))
+
+            ' A converter that writes more than a pipe holds: the form reads it all and doesn't hang.
+            Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "convertitore loquace")).FullName
+            Dim converter As String = IO.Path.Combine(folder, "DxfConverterCmd.exe")
+            IO.File.WriteAllText(converter, "#!/bin/sh" & vbLf & "timeout 10 printf '%070000d' 0" & vbLf)
+            Process.Start("chmod", "+x """ & converter & """").WaitForExit()
+            Dim path As String = Environment.GetEnvironmentVariable("PATH")
+            Environment.SetEnvironmentVariable("PATH", folder & IO.Path.PathSeparator & path)
+            Try
+                Click(form, "btSave", output)
+            Finally
+                Environment.SetEnvironmentVariable("PATH", path)
+            End Try
+            Assert.Equal({"File DWG", New String("0"c, 70000)}, shown)
         End Using
     End Sub
 End Class
