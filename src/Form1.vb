@@ -49,11 +49,9 @@ Public Partial Class Form1
             psi.CreateNoWindow = True
 
             Using p As Process = Process.Start(psi)
-                Dim sr As IO.StreamReader = p.StandardOutput
-                Dim srErr As IO.StreamReader = p.StandardError
                 ' Both streams are read while the converter runs, so it never waits on a full pipe.
-                Dim tErr As Task(Of String) = srErr.ReadToEndAsync()
-                Dim sOut As String = sr.ReadToEnd()
+                Dim tErr As Task(Of String) = p.StandardError.ReadToEndAsync()
+                Dim sOut As String = p.StandardOutput.ReadToEnd()
                 p.WaitForExit()
                 ' Standard output and error are joined, so any text from the converter is shown
                 ' below, even when the exit code is zero.
